@@ -29,6 +29,20 @@ Imports BELVITRA.Utility
 #End Region
 #Region " Class Constructor C&D part associated with the ISerializable interface "
     ''' <summary>
+    ''' New options object: each option takes its default value.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        _ActiveApplicationLOG = _ActiveApplicationLOG_DefVal
+        _AutoRunInit = _AutoRunInit_DefVal
+        _AutoRun = _AutoRun_DefVal
+        _SecondsWatcherQueryWithin = _SecondsWatcherQueryWithin_DefVal
+        _DisplayTimeNotification = _DisplayTimeNotification_DefVal
+        _InternetTimeOut = _InternetTimeOut_DefVal
+        _InternetIntervalSearchUpdates = _InternetIntervalSearchUpdates_DefVal
+    End Sub
+
+    ''' <summary>
     ''' Deserialization constructor. Visual Basic runs the field initializers after MyBase.New,
     ''' so the exception fields are already set when the upgrade fails.
     ''' </summary>
