@@ -154,8 +154,8 @@ Imports BELVITRA.Utility
 #End Region
 #Region " Class Versionable ReferencePoint "
     ''' <summary>
-    ''' The context parameter is not used. Returns True when every value for the given version
-    ''' was read without an exception.
+    ''' The context parameter is not used. Returns True when the version is known and every value
+    ''' for it was read without an exception.
     ''' </summary>
     <Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Usage", "CA1801:ReviewUnusedParameters", MessageId:="context")>
     Protected Function UpgradeInstance(ByVal from As Integer,
@@ -166,10 +166,9 @@ Imports BELVITRA.Utility
         ' EXC_UpgradeDataNotProvided.
         Try
             Select Case from
-                ' Version 0 data reads no values; the members keep the state they had after
-                ' construction.
-                Case _ClassVersion_000_Initial
-                Case _ClassVersion_001_SearchUpdateTimerIntervalMinTo5
+                ' Version 0 data holds the same values; version 1 raised the search update
+                ' interval minimum to 5, so a smaller stored interval is read as 5.
+                Case _ClassVersion_000_Initial, _ClassVersion_001_SearchUpdateTimerIntervalMinTo5
                     'In this section you will retain for
                     'each class member version.
                     Me.ActiveApplicationLOG = DirectCast(info.GetValue(NameOf(ActiveApplicationLOG), GetType(Boolean)), Boolean)
@@ -177,10 +176,11 @@ Imports BELVITRA.Utility
                     Me.SecondsWatcherQueryWithin = DirectCast(info.GetValue(NameOf(SecondsWatcherQueryWithin), GetType(Integer)), Integer)
                     Me.DisplayTimeNotification = DirectCast(info.GetValue(NameOf(DisplayTimeNotification), GetType(Integer)), Integer)
                     Me.InternetTimeOut = DirectCast(info.GetValue(NameOf(InternetTimeOut), GetType(Integer)), Integer)
-                    Me.InternetIntervalSearchUpdates = DirectCast(info.GetValue(NameOf(InternetIntervalSearchUpdates), GetType(Integer)), Integer)
-                ' Any other version number, including one higher than ClassVersion, also reads
-                ' nothing and still returns True.
+                    Me.InternetIntervalSearchUpdates = Math.Max(DirectCast(info.GetValue(NameOf(InternetIntervalSearchUpdates), GetType(Integer)), Integer), _InternetIntervalSearchUpdates_MinVal)
+                ' Any other version number, including one higher than ClassVersion, reads
+                ' nothing and returns False.
                 Case Else
+                    Return False
             End Select
 
             Return True

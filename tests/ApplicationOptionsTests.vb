@@ -90,9 +90,14 @@ Public Class ApplicationOptionsTests
     End Sub
 
     <Fact>
-    Public Sub Version0DataIsReadWithoutItsValues()
-        Dim read As ApplicationOptions = SaveAndRead(New StoredData From {{"_ClassVersion", 0}, {"InternetTimeOut", 60}})
-        Assert.NotEqual(60, read.InternetTimeOut)
+    Public Sub Version0DataIsUpgraded()
+        Dim read As ApplicationOptions = SaveAndRead(New StoredData From {
+            {"_ClassVersion", 0}, {"ActiveApplicationLOG", True}, {"AutoRun", False}, {"SecondsWatcherQueryWithin", 7},
+            {"DisplayTimeNotification", 12}, {"InternetTimeOut", 60}, {"InternetIntervalSearchUpdates", 2}})
+        Assert.True(read.ActiveApplicationLOG)
+        Assert.False(read.AutoRun)
+        Assert.Equal(60, read.InternetTimeOut)
+        Assert.Equal(5, read.InternetIntervalSearchUpdates)
     End Sub
 
     <Fact>
