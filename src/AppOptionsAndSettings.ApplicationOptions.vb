@@ -50,11 +50,10 @@ Imports BELVITRA.Utility
                                                                                ByVal context As System.Runtime.Serialization.StreamingContext)
         MyBase.New()
         Dim VersionNumber As Integer = DirectCast(info.GetValue(NameOf(_ClassVersion), GetType(Integer)), Integer)
-        Dim VersionNumberInt As Integer = Convert.ToInt32(VersionNumber)
-        If UpgradeInstance(VersionNumberInt, info, context) Then
+        If UpgradeInstance(VersionNumber, info, context) Then
             ' True when the data came from an older version: data saved as version 0 and read
             ' by version 1 gives 1 > 0.
-            _Changed = ClassVersion > VersionNumberInt
+            _Changed = ClassVersion > VersionNumber
         Else
             Throw EXC_UpgradeDataNotProvided
         End If
@@ -198,7 +197,7 @@ Imports BELVITRA.Utility
     ''' WhenApplyingChanges as they are.
     ''' </summary>
     Public Shadows Function Clone() As Object Implements System.ICloneable.Clone
-        Return DirectCast(Me.MemberwiseClone(), ApplicationOptions)
+        Return Me.MemberwiseClone()
     End Function
 #End Region
 
@@ -221,7 +220,7 @@ Imports BELVITRA.Utility
     ''' </summary>
     <System.ComponentModel.Browsable(True)>
     <System.ComponentModel.ReadOnly(False)>
-    <System.ComponentModel.DefaultValue(DirectCast(_ActiveApplicationLOG_DefVal, Boolean))>
+    <System.ComponentModel.DefaultValue(_ActiveApplicationLOG_DefVal)>
     <System.ComponentModel.DisplayName(ApplicationOptions.TXT_OPT_ActiveApplicationLOG_DspN)>
     <System.ComponentModel.Category(ApplicationOptions.TXT_OPT_CategoryGenericBehaviorOptions)>
     <System.ComponentModel.Description(ApplicationOptions.TXT_OPT_ActiveApplicationLOG_Desc & _ActiveApplicationLOG_DefStr & ApplicationOptions.TXT_Dot)>
@@ -267,7 +266,7 @@ Imports BELVITRA.Utility
     <System.ComponentModel.Browsable(True)>
     <System.ComponentModel.ReadOnly(False)>
     <System.ComponentModel.Category(ApplicationOptions.TXT_OPT_CategoryGenericBehaviorOptions)>
-    <System.ComponentModel.DefaultValue(DirectCast(_AutoRun_DefVal, Boolean))>
+    <System.ComponentModel.DefaultValue(_AutoRun_DefVal)>
     <System.ComponentModel.DisplayName(ApplicationOptions.TXT_OPT_AutoRun_DspN)>
     <System.ComponentModel.Description(ApplicationOptions.TXT_OPT_AutoRun_Desc & _AutoRun_DefStr & ApplicationOptions.TXT_Dot)>
     Public Property AutoRun() As Boolean
