@@ -327,8 +327,7 @@ Imports BELVITRA.Utility
                 ' The single string argument of this constructor becomes ParamName, not
                 ' Message. The text is the method name with the rejected value appended and no
                 ' separator.
-                Dim ex As New ArgumentOutOfRangeException(strManagedErrNo)         'ArgumentOutOfRangeException
-                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, ex))
+                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, New ArgumentOutOfRangeException(strManagedErrNo)))
                 Exit Property
             End If
             Me._HaveChanged = True
@@ -372,8 +371,7 @@ Imports BELVITRA.Utility
             If (value < _DisplayTimeNotification_MinVal) OrElse _
                (value > _DisplayTimeNotification_MaxVal) Then
                 Dim strManagedErrNo As String = $"{BelvitraIOExceptionHandler.CurrentMethodFQN()}{value}"       'Gets the current method Fully Qualified Name (FQN).
-                Dim ex As New ArgumentOutOfRangeException(strManagedErrNo)         'ArgumentOutOfRangeException
-                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, ex))
+                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, New ArgumentOutOfRangeException(strManagedErrNo)))
                 Exit Property
             End If
             Me._HaveChanged = True
@@ -420,8 +418,7 @@ Imports BELVITRA.Utility
             If (value < _InternetTimeOut_MinVal) OrElse _
                (value > _InternetTimeOut_MaxVal) Then
                 Dim strManagedErrNo As String = $"{BelvitraIOExceptionHandler.CurrentMethodFQN()}{value}"       'Gets the current method Fully Qualified Name (FQN).
-                Dim ex As New ArgumentOutOfRangeException(strManagedErrNo)         'ArgumentOutOfRangeException
-                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, ex))
+                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, New ArgumentOutOfRangeException(strManagedErrNo)))
                 Exit Property
             End If
             Me._HaveChanged = True
@@ -465,8 +462,7 @@ Imports BELVITRA.Utility
             If (value < _InternetIntervalSearchUpdates_MinVal) OrElse
                (value > _InternetIntervalSearchUpdates_MaxVal) Then
                 Dim strManagedErrNo As String = $"{BelvitraIOExceptionHandler.CurrentMethodFQN()}{value}"       'Gets the current method Fully Qualified Name (FQN).
-                Dim ex As New ArgumentOutOfRangeException(strManagedErrNo)         'ArgumentOutOfRangeException
-                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, ex))
+                OnManagedError(New BelvitraIOEventArgs(strManagedErrNo, New ArgumentOutOfRangeException(strManagedErrNo)))
                 Exit Property
             End If
             Me._HaveChanged = True
