@@ -81,9 +81,9 @@ Imports BELVITRA.Utility
 #End Region
 #Region " Original Class Code "
     ''' <summary>
-    ''' Same value as _DisplayTimeNotification_DefVal; the two must be changed together.
+    ''' The default of <see cref="DisplayTimeNotification"/>.
     ''' </summary>
-    Friend Const DEF_OPT_DisplayTimeNotification As Integer = 5
+    Friend Const DEF_OPT_DisplayTimeNotification As Integer = _DisplayTimeNotification_DefVal
 #Region " Property Strings "
     Friend Const TXT_Dot As String = "."
     Friend Const TXT_OPT_DefaultValue As String = "Default value: "
